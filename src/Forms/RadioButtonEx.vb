@@ -1,0 +1,12 @@
+Imports Norroto.SCat.Core.Forms
+Imports Norroto.SCat.Core.Constant
+Namespace Forms
+''' <summary>
+''' Adds nothing to RadioButtonExBase; it gives forms a project-level type to place.
+''' </summary>
+Public Class RadioButtonEx
+    Inherits RadioButtonExBase
+
+
+End Class
+End Namespace

@@ -1,0 +1,160 @@
+Namespace Intfs.DatabaseEntity
+''' <summary>
+''' Lテーブルアクセスインターフェース（集荷指示取込）
+''' </summary>
+''' <remarks></remarks>
+Public Interface ILSyukaSijiImpDbEntity
+    ''' <summary>
+    ''' 集荷指示取込み履歴№
+    ''' </summary>
+    ''' <value>集荷指示取込み履歴№を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>集荷指示取込み履歴№を返す</returns>
+    ''' <remarks></remarks>
+    Property SsTorikomiRirekiSeq As Decimal
+    ''' <summary>
+    ''' 集荷指示取込み履歴№
+    ''' </summary>
+    ''' <value>集荷指示取込み履歴№を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>集荷指示取込み履歴№を返す</returns>
+    Property SsTorikomiRirekiSeqToString As String
+    ''' <summary>
+    ''' 出荷拠点コード
+    ''' </summary>
+    ''' <value>出荷拠点コードを設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>出荷拠点コードを返す</returns>
+    ''' <remarks></remarks>
+    Property SyukaKyoten As String
+    ''' <summary>
+    ''' 取込み年月日
+    ''' </summary>
+    ''' <value>取込み年月日を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み年月日を返す</returns>
+    ''' <remarks></remarks>
+    Property TorikomiDate As String
+    ''' <summary>
+    ''' 取込み時刻
+    ''' </summary>
+    ''' <value>取込み時刻を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み時刻を返す</returns>
+    ''' <remarks></remarks>
+    Property TorikomiTime As String
+    ''' <summary>
+    ''' 取込み回数
+    ''' </summary>
+    ''' <value>取込み回数を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み回数を返す</returns>
+    ''' <remarks></remarks>
+    Property TorikomiKaisu As Decimal
+    ''' <summary>
+    ''' 取込み回数
+    ''' </summary>
+    ''' <value>取込み回数を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み回数を返す</returns>
+    ''' <remarks></remarks>
+    Property TorikomiKaisuToString As String
+    ''' <summary>
+    ''' 取込み成功件数
+    ''' </summary>
+    ''' <value>取込み成功件数を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み成功件数を返す</returns>
+    ''' <remarks></remarks>
+    Property TrkmSeijoKensu As Decimal
+    ''' <summary>
+    ''' 取込み成功件数
+    ''' </summary>
+    ''' <value>取込み成功件数を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み成功件数を返す</returns>
+    ''' <remarks></remarks>
+    Property TrkmSeijoKensuToString As String
+    ''' <summary>
+    ''' 取込み警告件数
+    ''' </summary>
+    ''' <value>取込み警告件数を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み警告件数を返す</returns>
+    ''' <remarks></remarks>
+    Property TrkmKekokuKensu As Decimal
+    ''' <summary>
+    ''' 取込み警告件数
+    ''' </summary>
+    ''' <value>取込み警告件数を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み警告件数を返す</returns>
+    ''' <remarks></remarks>
+    Property TrkmKekokuKensuToString As String
+    ''' <summary>
+    ''' 取込み異常件数
+    ''' </summary>
+    ''' <value>取込み異常件数を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み異常件数を返す</returns>
+    ''' <remarks></remarks>
+    Property TrkmIjouKensu As Decimal
+    ''' <summary>
+    ''' 取込み異常件数
+    ''' </summary>
+    ''' <value>取込み異常件数を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み異常件数を返す</returns>
+    ''' <remarks></remarks>
+    Property TrkmIjouKensuToString As String
+    ''' <summary>
+    ''' 取込み警告フラグ
+    ''' </summary>
+    ''' <value>取込み警告フラグを設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>取込み警告フラグを返す</returns>
+    ''' <remarks></remarks>
+    Property TorikomiKeikokuFlag As String
+    ''' <summary>
+    ''' 集荷指示№(MIN値)
+    ''' </summary>
+    ''' <value>集荷指示№(MIN値)を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>集荷指示№(MIN値)を返す</returns>
+    ''' <remarks></remarks>
+    Property SyukaSijiMinBango As String
+    ''' <summary>
+    ''' 集荷指示№(MAX値)
+    ''' </summary>
+    ''' <value>集荷指示№(MAX値)を設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>集荷指示№(MAX値)を返す</returns>
+    ''' <remarks></remarks>
+    Property SyukaSijiMaxBango As String
+    ''' <summary>
+    ''' 管理拠点判定フラグ
+    ''' </summary>
+    ''' <value>管理拠点判定フラグを設定するための値を指定する</value>
+    ''' <remarks></remarks>
+    ''' <value></value>
+    ''' <returns>管理拠点判定フラグを返す</returns>
+    ''' <remarks></remarks>
+    Property KanriKyotenFlag As String
+End Interface
+End Namespace
