@@ -818,7 +818,7 @@ Public Class SSS
             delNoDatas = True
         End If
 
-        Dim sqls As List(Of String) = SqlExecuteUtility.GetLSql(lHanyoMList, delNoDatas)
+        Dim sqls As List(Of String) = SqlExecuteUtility.GetLSql(lHanyoMList)
 
         If SharedInfo.IsPostgres Then
             Dim pgMgr As New DatabaseEntityManagerBase.DbEntityManagerPub(SharedInfo)

@@ -1,5 +1,5 @@
-Imports Norroto.SCat.Core.Forms
-Imports Norroto.SCat.Core.Constant
+Imports Ysd.SCat.Core.Forms
+Imports Ysd.SCat.Core.Constant
 Namespace Forms
 ''' <summary>
 ''' Adds nothing to RadioButtonExBase; it gives forms a project-level type to place.

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Runtime.CompilerServices
-Imports Norroto.SCat.Core.Forms
+Imports Ysd.SCat.Core.Forms
 
 
 Namespace Forms

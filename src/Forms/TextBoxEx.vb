@@ -1,8 +1,8 @@
 Option Compare Text
 Imports System.ComponentModel
-Imports Norroto.SCat.Core.Forms
-Imports Norroto.SCat.Core.Constant
-Imports Norroto.SCat.Core.Utility
+Imports Ysd.SCat.Core.Forms
+Imports Ysd.SCat.Core.Constant
+Imports Ysd.SCat.Core.Utility
 
 Namespace Forms
 Public Class TextBoxEx

@@ -1,10 +1,10 @@
 Option Compare Text
-Imports Norroto.SCat.Core.MyApplication
-Imports Norroto.SCat.Core.DataAccess
-Imports Norroto.SCat.Core.Errors
+Imports Ysd.SCat.Core.MyApplication
+Imports Ysd.SCat.Core.DataAccess
+Imports Ysd.SCat.Core.Errors
 Imports exec_kanri_bat_2017.DataAccess
 Imports exec_kanri_bat_2017.Errors
-Imports Norroto.SCat.Core.Utility
+Imports Ysd.SCat.Core.Utility
 
 Namespace MyApplication
 ''' <com>5AF19E927EE7</com>    <!-- SharedInformation -->

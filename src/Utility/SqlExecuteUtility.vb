@@ -1,7 +1,7 @@
 Option Compare Text
 
 Imports System.Security.Cryptography
-Imports Norroto.SCat.Core.DataAccess
+Imports Ysd.SCat.Core.DataAccess
 
 Imports exec_kanri_bat_2017.Entity.DatabaseEntity
 

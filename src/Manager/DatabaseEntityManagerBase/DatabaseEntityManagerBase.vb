@@ -1,9 +1,9 @@
 Imports exec_kanri_bat_2017.DataAccess
 Imports exec_kanri_bat_2017.Entity.DatabaseEntity
-Imports Norroto.SCat.Db.Postgres
-Imports Norroto.SCat.Core.DataAccess
-Imports Norroto.SCat.Core.EnumType
-Imports Norroto.SCat.Core.IO
+Imports Ysd.SCat.Db.Postgres
+Imports Ysd.SCat.Core.DataAccess
+Imports Ysd.SCat.Core.EnumType
+Imports Ysd.SCat.Core.IO
 
 Namespace Manager.DatabaseEntityManagerBase
     ''' <summary>
@@ -99,7 +99,7 @@ Namespace Manager.DatabaseEntityManagerBase
         ''' </summary>
         ''' <returns></returns>
         ''' <remarks>			VB6 Source [M_DBCtrl.GetDatabaseControl]</remarks>
-        Protected Overrides Function GetDatabaseManager() As Norroto.SCat.Core.DataAccess.AbstractDataBaseManager
+        Protected Overrides Function GetDatabaseManager() As Ysd.SCat.Core.DataAccess.AbstractDataBaseManager
             ' The base class runs its queries through this, so they share the accessor returned by
             ' MyDatabase.
             Return _myDatabase
