@@ -51,7 +51,7 @@ Namespace Ysd.Scat.Logger
             line.Append(Now.ToString("yyyy/MM/dd HH:mm:ss.fff")).Append(" [").Append(level).Append("] ").Append(message)
             If values IsNot Nothing Then
                 For Each entry As DictionaryEntry In values
-                    line.AppendLine().Append("    ").Append(entry.Key).Append(": ").Append(entry.Value)
+                    line.Append(vbCrLf).Append("    ").Append(entry.Key).Append(": ").Append(entry.Value)
                 Next
             End If
             SyncLock _lock

@@ -37,9 +37,10 @@ Namespace Ysd.SCat.Core.Utility
     End Class
 
     Public Class SharedApplication
-        ''' <summary>The version of the program that runs.</summary>
+        ''' <summary>The version of the assembly that asks.</summary>
+        <Runtime.CompilerServices.MethodImpl(Runtime.CompilerServices.MethodImplOptions.NoInlining)>
         Public Shared Function GetVersionForAssembly() As String
-            Return Reflection.Assembly.GetEntryAssembly().GetName().Version.ToString()
+            Return Reflection.Assembly.GetCallingAssembly().GetName().Version.ToString()
         End Function
 
         Public Shared Function GetSpFolderLocalApplicationData() As String
