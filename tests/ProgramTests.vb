@@ -26,4 +26,33 @@ Public Class ProgramTests
         Assert.Contains("[INFO] exec_kanri_bat_2017起動処理開始しました。" & vbCrLf & "    バージョン: " & GetType(SSS).Assembly.GetName().Version.ToString(), log)
     End Sub
 
+    <Fact>
+    Public Sub ASecondStartIsRefused()
+        Dim app As String = CopyOfProgram()
+        Dim log As String = Path.Combine(app, "log", Now.ToString("yyyyMMdd") & ".log")
+        Using first = StartProgram(app)
+            Try
+                WaitUntil(Function() File.Exists(log))
+                Using second = StartProgram(app)
+                    SendToWindow("警告")
+                    Assert.True(second.WaitForExit(30000))
+                End Using
+                Assert.False(first.HasExited)
+            Finally
+                first.Kill()
+            End Try
+        End Using
+        Assert.Contains("[WARN] 既にシステムが起動しています。", File.ReadAllText(log))
+    End Sub
+
+    <Fact>
+    Public Sub AStartWhoseLogCannotBeWrittenEnds()
+        Dim app As String = CopyOfProgram()
+        File.WriteAllText(Path.Combine(app, "log"), "a file where the log folder belongs")
+        Using program = StartProgram(app)
+            SendToWindow("エラー")
+            Assert.True(program.WaitForExit(30000))
+        End Using
+    End Sub
+
 End Class

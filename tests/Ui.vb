@@ -4,10 +4,14 @@ Imports System.Threading
 ''' <summary>
 ''' Runs WinForms code on a thread of its own, as the program runs it, and answers the dialogs that
 ''' it opens: a message box with its first button (its text is kept in Messages), a folder dialog
-''' with OK. Other forms are handed to onForm.
+''' with FolderDialogButton. Other forms are handed to onForm.
 ''' </summary>
 Friend Module Ui
     Friend ReadOnly Messages As New List(Of String)
+    ''' <summary>The button that answers a folder dialog: okButton or cancelButton.</summary>
+    Friend FolderDialogButton As String = "okButton"
+    ''' <summary>The folder that the user picks in a folder dialog; Nothing picks none.</summary>
+    Friend FolderToChoose As String
 
     Friend Sub Run(body As Action, Optional onForm As Action(Of Form) = Nothing)
         Messages.Clear()
@@ -38,8 +42,9 @@ Friend Module Ui
                     Messages.Add(CStr(form.GetType().GetField("msgbox_text", flags).GetValue(form)))
                     DirectCast(form.GetType().GetField("buttons", flags).GetValue(form), Button())(0).PerformClick()
                 Case "DialogForm"
-                    Dim dialog = form.GetType().GetField("owner", flags).GetValue(form)
-                    DirectCast(dialog.GetType().GetField("okButton", flags).GetValue(dialog), Button).PerformClick()
+                    Dim dialog = DirectCast(form.GetType().GetField("owner", flags).GetValue(form), FolderBrowserDialog)
+                    If FolderToChoose IsNot Nothing Then dialog.SelectedPath = FolderToChoose
+                    DirectCast(dialog.GetType().GetField(FolderDialogButton, flags).GetValue(dialog), Button).PerformClick()
                 Case Else
                     If onForm IsNot Nothing Then onForm(form)
             End Select
