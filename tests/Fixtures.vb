@@ -48,8 +48,8 @@ Friend Module Folders
     ''' <summary>Waits for the window with this title, then sends it keys (an xdotool command such as "key Return").</summary>
     Friend Sub SendToWindow(title As String, Optional keys As String = "key Return")
         Const script As String = "for i in $(seq 600); do for w in $(xdotool search --name .); do " &
-            "[ ""$(xdotool getwindowname $w)"" = ""$0"" ] && exec xdotool "
-        Assert.True(RunCommand("bash", "-c '" & script & keys & "; done; sleep 0.1; done; exit 1' '" & title & "'"), title & " did not open")
+            "[ ""$(xdotool getwindowname $w)"" = ""$0"" ] && { xdotool "
+        Assert.True(RunCommand("bash", "-c '" & script & keys & "; exit; }; done; sleep 0.1; done; exit 1' '" & title & "'"), title & " did not open")
     End Sub
 
 End Module
