@@ -100,55 +100,69 @@ Namespace Ysd.SCat.Core.DataAccess
         End Function
     End Class
 
-    ''' <summary>The rows of one statement.</summary>
+    ''' <summary>
+    ''' The rows of one statement, read in full when it runs, so that the connection is free for the
+    ''' next statement while they are read (GetRowSql draws a sequence value for each row).
+    ''' </summary>
     Public Class AbstractDataReader
         Implements IDisposable
 
-        Private ReadOnly _reader As DbDataReader
+        Private ReadOnly _names As String()
+        Private ReadOnly _rows As New List(Of Object())
+        Private _index As Integer = -1
 
         Public Sub New(reader As DbDataReader)
-            _reader = reader
+            Using reader
+                _names = Enumerable.Range(0, reader.FieldCount).Select(AddressOf reader.GetName).ToArray()
+                While reader.Read()
+                    Dim values(reader.FieldCount - 1) As Object
+                    reader.GetValues(values)
+                    _rows.Add(values)
+                End While
+            End Using
         End Sub
 
         Public ReadOnly Property HasRows As Boolean
             Get
-                Return _reader.HasRows
+                Return _rows.Count > 0
             End Get
         End Property
 
         Public ReadOnly Property FieldCount As Integer
             Get
-                Return _reader.FieldCount
+                Return _names.Length
             End Get
         End Property
 
+        ''' <summary>A field by its name, in any case.</summary>
         Default Public ReadOnly Property Item(name As String) As Object
             Get
-                Return _reader(name)
+                Return _rows(_index)(Array.FindIndex(_names, Function(n) String.Equals(n, name, StringComparison.OrdinalIgnoreCase)))
             End Get
         End Property
 
         Default Public ReadOnly Property Item(index As Integer) As Object
             Get
-                Return _reader(index)
+                Return _rows(_index)(index)
             End Get
         End Property
 
         ''' <summary>The field's string form; Null gives an empty string.</summary>
         Public Function ItemStr(index As Integer) As String
-            Return Convert.ToString(_reader(index))
+            Return Convert.ToString(Item(index))
         End Function
 
         Public Function Read() As Boolean
-            Return _reader.Read()
+            _index += 1
+            Return _index < _rows.Count
         End Function
 
         Public Function GetName(index As Integer) As String
-            Return _reader.GetName(index)
+            Return _names(index)
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            _reader.Dispose()
+            _rows.Clear()
         End Sub
     End Class
 End Namespace
