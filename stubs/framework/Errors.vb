@@ -1,5 +1,4 @@
 ' Stand-in for the maker's framework library: the handler of unhandled exceptions (Ysd.SCat.Core.Errors).
-Imports System.Threading
 Imports Ysd.SCat.Core.Forms
 
 Namespace Ysd.SCat.Core.Errors

@@ -12,7 +12,7 @@ Namespace Ysd.Scat.Logger
         Private Const KEEP_DAYS As Integer = 30
         Private Shared ReadOnly _lock As New Object
 
-        Public Shared ReadOnly Property LogFolder As String
+        Private Shared ReadOnly Property LogFolder As String
             Get
                 Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "log")
             End Get
