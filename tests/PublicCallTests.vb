@@ -29,6 +29,10 @@ Public Class PublicCallTests
         Assert.Equal("管理情報 password", TripleDes.DecryptString(hex))
         Dim connectFile As String() = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "connect2.txt"))
         Assert.Equal("scmain-stand-in", TripleDes.DecryptString(connectFile(1).Split("|"c)(1)))
+        Dim key As Byte() = Enumerable.Range(101, 24).Select(Function(b) CByte(b)).ToArray(), iv As Byte() = {8, 7, 6, 5, 4, 3, 2, 1}
+        Dim own As String = TripleDes.EncryptString("管理情報 password", key, iv)
+        Assert.NotEqual(hex, own)
+        Assert.Equal("管理情報 password", TripleDes.DecryptString(own, key, iv))
 
         Dim folder As String = NewTempFolder()
         Dim plain As String = Path.Combine(folder, "plain.txt"), secret As String = Path.Combine(folder, "secret"), back As String = Path.Combine(folder, "back.txt")

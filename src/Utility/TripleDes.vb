@@ -153,8 +153,8 @@ Public Class TripleDes
     Public Shared Function EncryptString(inValue As String, Optional tdesKey As Byte() = Nothing, Optional tdesIV As Byte() = Nothing) As String
 
         Dim retValue As String = ""
-        tdesKey = GetTDesKey()
-        tdesIV = GetTDesIV()
+        If tdesKey Is Nothing Then tdesKey = GetTDesKey()
+        If tdesIV Is Nothing Then tdesIV = GetTDesIV()
 
         Dim utf8Arr = Encoding.UTF8.GetBytes(inValue)
 
@@ -198,8 +198,8 @@ Public Class TripleDes
     Public Shared Function DecryptString(inValue As String, Optional tdesKey As Byte() = Nothing, Optional tdesIV As Byte() = Nothing) As String
 
         Dim retValue As String = ""
-        tdesKey = GetTDesKey()
-        tdesIV = GetTDesIV()
+        If tdesKey Is Nothing Then tdesKey = GetTDesKey()
+        If tdesIV Is Nothing Then tdesIV = GetTDesIV()
 
         Dim src As Integer = CInt(inValue.Length / 2)
         Dim bytes = New Byte(src - 1) {}
