@@ -101,6 +101,22 @@ Public Class SssTests
     End Sub
 
     <Fact>
+    Public Sub TheConnectionFileIsTheSpFileInSpModeAndItsValuesAreKeptWhole()
+        Dim sp As String = NewTempFolder()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "connect2.txt"), Path.Combine(sp, "connect2sp.txt"))
+        Dim database As New DataAccess.MyDataBaseManager()
+        Assert.True(database.MyOpen(New SharedInformation With {.ActivationMode = "SP", .PathUserSetting = sp, .ApplicationFolderPath = NewTempFolder()}))
+        Assert.True(database.ExecuteReader("select 1").HasRows)
+        database.Close()
+
+        Dim plain As String = NewTempFolder()
+        File.WriteAllLines(Path.Combine(plain, "connect2.txt"), {"Server=127.0.0.1;Port=59626;Database=scmain;User Id=scmain;Password=stand=in;", "scmain|stand=in|scmain|127.0.0.1|59626"})
+        database = New DataAccess.MyDataBaseManager()
+        Assert.ThrowsAny(Of Exception)(Function() database.MyOpen(New SharedInformation With {.ApplicationFolderPath = plain}))
+        Assert.Contains(";Password=stand=in;", database.ConnectionString)
+    End Sub
+
+    <Fact>
     Public Sub ClosingTheFormClosesTheConnection()
         Ui.Run(Sub()
                    Dim form = ShowMain()

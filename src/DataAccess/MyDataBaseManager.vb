@@ -158,11 +158,14 @@ Public Class MyDataBaseManager
             Dim connect2PathAll As String
             Dim fileLoadFlag As Boolean = False
 
-            ' The config XML can point to a connection file under PathUserSetting. That file is
+            ' In SP activation mode appFilePath is the SP connection file itself. Otherwise the
+            ' config XML can point to a connection file under PathUserSetting. That file is
             ' used only if it exists; otherwise the per-user file and then the public file are
             ' tried.
-            If System.IO.File.Exists(appFilePath) Then
-                Using fs As System.IO.FileStream = New System.IO.FileStream(appFilePath, FileMode.Open)
+            If sharedInfo.ActivationMode = "SP" Then
+                fileLoadFlag = System.IO.File.Exists(appFilePath)
+            ElseIf System.IO.File.Exists(appFilePath) Then
+                Using fs As System.IO.FileStream = New System.IO.FileStream(appFilePath, FileMode.Open, FileAccess.Read)
                     wkEntConf = CType(objXML.Deserialize(fs), WkEntityConfigFile)
 
                     fs.Close()
@@ -208,7 +211,7 @@ Public Class MyDataBaseManager
 
                         For i As Integer = 0 To max
                             dataRec = fileTextLine(i)
-                            fileTextLineConnect = dataRec.Split(New Char() {"="c})
+                            fileTextLineConnect = dataRec.Split(New Char() {"="c}, 2)
                             cnStr = cnStr & fileTextLineConnect(0) & "="
                             ' Option Compare Text makes this key match case-insensitively, so
                             ' "password=" is treated the same as "Password=".
