@@ -196,6 +196,22 @@ Public Class PublicCallTests
     End Sub
 
     <Fact>
+    Public Sub PsqlIsReadToTheEndAndWithoutPostgresNoCopyIsMoved()
+        Dim info = Connect()
+        Dim util As New GetInfoUtility(info)
+        util.CreateWorkFolder(NewTempFolder(), "work")
+        Dim run = Threading.Tasks.Task.Run(Function() util.getInfoSQL("select repeat('x', 200000)", "big.txt"))
+        Assert.True(run.Wait(60000))
+        Assert.Contains(New String("x"c, 200000), File.ReadAllText(Path.Combine(util.WorkFolderData, "big.txt")))
+        info.MyDatabase.Close()
+
+        Dim other As New GetInfoUtility(New SharedInformation)
+        other.CreateWorkFolder(NewTempFolder(), "work")
+        Assert.False(other.getInfoDatacopy("m_kyoten", "m_kyoten.csv", "sqllog.txt"))
+        Assert.Empty(Directory.GetFiles(other.WorkFolderData))
+    End Sub
+
+    <Fact>
     Public Sub PostgresUtilityWritesThePasswordFileAndPutsBackTheOneItReplaced()
         Dim pgpass As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "postgresql", "pgpass.conf")
         Dim kept As String = If(File.Exists(pgpass), File.ReadAllText(pgpass), Nothing)

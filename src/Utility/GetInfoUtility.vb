@@ -194,10 +194,12 @@ Public Class GetInfoUtility
 
         Using psInfo As Process = Process.Start(pa)
 
-            ' Standard output is read to the end before WaitForExit, so the child cannot stall on
-            ' a full output pipe while being waited on.
+            ' Standard error is drained in the background and standard output is read to the end
+            ' before WaitForExit, so the child cannot stall on a full pipe while being waited on.
+            ' Output is kept only when there is an output file.
+            psInfo.BeginErrorReadLine()
+            output = psInfo.StandardOutput.ReadToEnd()
             If outFilename <> "" Then
-                output = psInfo.StandardOutput.ReadToEnd()
                 Call WriteText(outFilename, output)
             End If
 
@@ -485,12 +487,12 @@ Public Class GetInfoUtility
             ' comma-separated in SJIS.
             pgSql = pgSql & "'" & outPath.Replace("'", "''") & "'" & " USING DELIMITERS ','" & " with encoding 'SJIS'"
             Call getInfoSQL(pgSql, outFilename)
-        End If
 
-        ' File.Move throws if the CSV was not produced or if a file with that name already exists
-        ' in Data.
-        Call File.Move(outPath, WorkFolderData & "\" & outCSV)
-        getInfoDatacopy = True
+            ' File.Move throws if the CSV was not produced or if a file with that name already
+            ' exists in Data.
+            Call File.Move(outPath, WorkFolderData & "\" & outCSV)
+            getInfoDatacopy = True
+        End If
     End Function
 #End Region
 
@@ -572,10 +574,10 @@ Public Class GetInfoUtility
                 ' any file.
                 Return True
             End Try
-        End If
 
-        Call File.Move(outPath, WorkFolderData & "\" & outCSV)
-        getCsvBySql = True
+            Call File.Move(outPath, WorkFolderData & "\" & outCSV)
+            getCsvBySql = True
+        End If
     End Function
 #End Region
 
