@@ -500,10 +500,10 @@ Public Class GetInfoUtility
 #Region "データcopy処理（全テーブル出力対応 サブ）"
     Public Function getInfoDatacopySub(ByVal tname As String, ByVal outCSV As String, ByVal outFilename As String) As Boolean
         ' The database's SQL log settings are saved here, pointed at the Data folder for this
-        ' export, and restored at the end.
+        ' export, and restored at the end, also when the export fails.
         Dim sqlLogExportMode As Ysd.SCat.Core.DataAccess.AbstractDataBaseManager.SqlLogExportModeList = SharedInfo.MyDatabase.SqlLogExportMode
-        Dim sqlLogFilePath As String = ""
-        Dim sqlLogFileName As String = ""
+        Dim sqlLogFilePath As String = SharedInfo.MyDatabase.SqlLogFilePath
+        Dim sqlLogFileName As String = Nothing
         If SharedInfo.MyDatabase.SqlLogFileName IsNot Nothing Then
             sqlLogFilePath = SharedInfo.MyDatabase.SqlLogFilePath
             sqlLogFileName = SharedInfo.MyDatabase.SqlLogFileName
@@ -512,36 +512,40 @@ Public Class GetInfoUtility
         SharedInfo.MyDatabase.SqlLogFilePath = Me.WorkFolderData
         SharedInfo.MyDatabase.SqlLogFileName = outFilename
 
-        '通常全テーブル出力対応
-        Dim sqlTxt As String = "SELECT * FROM " & tname
-        Dim reader As Ysd.SCat.Core.DataAccess.AbstractDataReader
-        reader = SharedInfo.MyDatabase.ExecuteReader(sqlTxt)
+        Dim reader As Ysd.SCat.Core.DataAccess.AbstractDataReader = Nothing
+        Try
+            '通常全テーブル出力対応
+            Dim sqlTxt As String = "SELECT * FROM " & tname
+            reader = SharedInfo.MyDatabase.ExecuteReader(sqlTxt)
 
-        'CSVに出力
-        Dim writeStr As String
-        Using csvWriter As New Ysd.SCat.Core.IO.ExportCsvWriter
-            ' Fields are written without enclosing quotes, separated by commas.
-            csvWriter.IsEncircle = False
-            csvWriter.Delimiter = ","
-            csvWriter.Open(Me.WorkFolderData & "\" & outCSV, False)
+            'CSVに出力
+            Dim writeStr As String
+            Using csvWriter As New Ysd.SCat.Core.IO.ExportCsvWriter
+                ' Fields are written without enclosing quotes, separated by commas.
+                csvWriter.IsEncircle = False
+                csvWriter.Delimiter = ","
+                csvWriter.Open(Me.WorkFolderData & "\" & outCSV, False)
 
-            While reader.Read()
-                For col As Integer = 0 To reader.FieldCount - 1
-                    'CSV出力
-                    writeStr = reader.Item(col).ToString().Replace(ControlChars.Cr, "").Replace(ControlChars.Lf, "")
-                    csvWriter.WriteFieldAppend(writeStr)
-                Next
+                While reader.Read()
+                    For col As Integer = 0 To reader.FieldCount - 1
+                        'CSV出力
+                        writeStr = reader.Item(col).ToString().Replace(ControlChars.Cr, "").Replace(ControlChars.Lf, "")
+                        csvWriter.WriteFieldAppend(writeStr)
+                    Next
 
-                'レコード終端
-                csvWriter.WriteFieldEnd()
-            End While
-        End Using
-
-        SharedInfo.MyDatabase.SqlLogExportMode = sqlLogExportMode
-        If SharedInfo.MyDatabase.SqlLogFileName IsNot Nothing Then
-            SharedInfo.MyDatabase.SqlLogFilePath = sqlLogFilePath
-            SharedInfo.MyDatabase.SqlLogFileName = sqlLogFileName
-        End If
+                    'レコード終端
+                    csvWriter.WriteFieldEnd()
+                End While
+            End Using
+            getInfoDatacopySub = True
+        Finally
+            If reader IsNot Nothing Then reader.Dispose()
+            SharedInfo.MyDatabase.SqlLogExportMode = sqlLogExportMode
+            If SharedInfo.MyDatabase.SqlLogFileName IsNot Nothing Then
+                SharedInfo.MyDatabase.SqlLogFilePath = sqlLogFilePath
+                SharedInfo.MyDatabase.SqlLogFileName = sqlLogFileName
+            End If
+        End Try
     End Function
 #End Region
     ' 300トリハダシ------<<<
