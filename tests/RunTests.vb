@@ -33,6 +33,8 @@ Public Class RunTests
 
     <Fact>
     Public Sub ExecuteCollectsEverythingIntoOneArchive()
+        Dim csvWork As String = Path.Combine(New MyApplication.SharedInformation().GetAppDataRoot(), "CsvWork")
+        If Directory.Exists(csvWork) Then Directory.Delete(csvWork, True)
         Dim run = Execute("NoTable.txt")
         Try
             ' Job 9 stops here under Mono: opening the archive's folder raises an unhandled error.
@@ -66,6 +68,7 @@ Public Class RunTests
         Assert.Contains("NOHIN_SITEI_TIME_KBN,2,2026/11/01 09:00:00,2026/11/01 09:00:00,1416,\N,", File.ReadAllText(Path.Combine(data, "m_hanyo_m.csv"), SJis))
         Assert.Equal(15, Regex.Matches(File.ReadAllText(Path.Combine(data, "sqllog.txt")), "COPY  \w+ TO STDOUT").Count)
         Assert.Equal({"2026/11,0,01,2", "2026/12,0,01,3", "2026/12,0,14,1"}, File.ReadAllLines(Path.Combine(data, "statistics_by_time_kbn.csv")))
+        Assert.Empty(Directory.GetFiles(csvWork))
 
         Assert.Contains("exec_kanri_bat_2017起動処理開始しました。", File.ReadAllText(Directory.GetFiles(folder, "*.log").Single()))
         Assert.Equal("ABC", File.ReadAllText(Path.Combine(folder, "CompanyName_ABC.txt")))

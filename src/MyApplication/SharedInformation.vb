@@ -218,7 +218,7 @@ Public Class SharedInformation
     ''' </summary>
     ''' <returns></returns>
     Public Function GetCsvImpWorkFilePath() As String
-        Return String.Concat(Me.GetAppDataRoot(), APP_CSV_WORK_DIR, APP_CSV_WORK_FILE)
+        Return String.Concat(Me.GetAppDataRoot(), APP_CSV_WORK_DIR, "\", APP_CSV_WORK_FILE)
     End Function
 
     ''' <summary>
