@@ -113,7 +113,9 @@ Public Class RunTests
         End Try
         Dim errorLog As String = Directory.GetFiles(run.App, "SendMail_*.log").Single()
         Assert.Matches("SendMail_\d{17}\.log$", errorLog)
-        Assert.Contains("[ システム定義のエラーメッセージ ]", File.ReadAllText(errorLog))
+        Dim report As String = File.ReadAllText(errorLog)
+        Dim outer As String = Regex.Match(report, "\[ システム定義のエラーメッセージ \]\r?\n.+").Value
+        Assert.Single(Regex.Matches(report, Regex.Escape(outer)))
     End Sub
 
     ''' <summary>An SMTP server on loopback port 25, for the support address's mail host, that keeps one message.</summary>

@@ -78,8 +78,7 @@ Public Class LogMessageUtility
     ''' <returns>例外メッセージ文字列</returns>
     ''' <remarks></remarks>
     Public Shared Function GetBaseExceptionInfo(ByVal ex As Exception, Optional msg As String = "") As String
-        ' msg comes first in the result. The recursive call below relies on this to carry the text
-        ' built so far.
+        ' msg comes first in the result.
         Dim bl As New StringBuilder(msg)
 
         bl.AppendLine("[ システム定義のエラーメッセージ ]")
@@ -108,9 +107,8 @@ Public Class LogMessageUtility
             bl.AppendLine()
             bl.AppendLine()
 
-            ' The inner exception's report starts with everything written so far, and that whole
-            ' result is appended.
-            bl.Append(LogMessageUtility.GetBaseExceptionInfo(ex.InnerException, bl.ToString()))
+            ' The inner exception's own report is appended after everything written so far.
+            bl.Append(LogMessageUtility.GetBaseExceptionInfo(ex.InnerException))
         End If
 
         Return bl.ToString()
