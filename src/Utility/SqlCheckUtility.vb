@@ -113,11 +113,11 @@ Namespace Utility
             sb.AddSqlLine("            WHEN 'decimal'")
             sb.AddSqlLine("                THEN (pgatt.atttypmod - 4) / 65536")
             sb.AddSqlLine("            WHEN 'date'")
-            sb.AddSqlLine("                THEN COALESCE(pgatt.atttypmod - 4, 10)")
+            sb.AddSqlLine("                THEN COALESCE(NULLIF(pgatt.atttypmod, -1) - 4, 10)")
             sb.AddSqlLine("            WHEN 'time'")
-            sb.AddSqlLine("                THEN COALESCE(pgatt.atttypmod - 4, 8)")
+            sb.AddSqlLine("                THEN COALESCE(NULLIF(pgatt.atttypmod, -1) - 4, 8)")
             sb.AddSqlLine("            WHEN 'timestamp'")
-            sb.AddSqlLine("                THEN COALESCE(pgatt.atttypmod - 4, 19)")
+            sb.AddSqlLine("                THEN COALESCE(NULLIF(pgatt.atttypmod, -1) - 4, 19)")
             ' For length-limited types, atttypmod is the declared length plus 4. For example,
             ' varchar(20) stores 24 and shows 20.
             sb.AddSqlLine("            ELSE pgatt.atttypmod - 4 ")
