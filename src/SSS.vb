@@ -1350,6 +1350,7 @@ Public Class SSS
                     LogMessageUtility.InfoMessage("mailtoのレジストリキーが存在しないのでメーラー起動をキャンセルしました", False)
                     Return
                 End If
+                regKey.Close()
             Catch ex As Exception
                 LogMessageUtility.ErrorMessage("レジストリ参照で例外が発生したのでメーラー起動をキャンセルしました", False)
                 LogMessageUtility.ErrorMessage(LogMessageUtility.GetBaseExceptionInfo(ex, ""), False)
@@ -1362,16 +1363,16 @@ Public Class SSS
             sb.Append(TO_MAIL_ADDRESS)
 
             sb.Append("?subject=")
-            sb.Append(GetMailSubject())
+            sb.Append(Uri.EscapeDataString(GetMailSubject()))
 
             sb.Append("&body=")
-            sb.Append(GetMailBody())
+            sb.Append(Uri.EscapeDataString(GetMailBody()))
 
             LogMessageUtility.InfoMessage("メーラー起動パラメータ: " & sb.ToString(), False)
             Try
                 ' A Win32Exception, such as no program handling the URI, is only logged; any other
                 ' exception propagates.
-                System.Diagnostics.Process.Start(Uri.EscapeUriString(sb.ToString()))
+                System.Diagnostics.Process.Start(sb.ToString())
             Catch ex As Win32Exception
                 LogMessageUtility.ErrorMessage(LogMessageUtility.GetBaseExceptionInfo(ex, ""), False)
             Catch ex As Exception

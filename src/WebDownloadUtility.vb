@@ -427,7 +427,7 @@ Public Class WebDownloadUtility
             Select Case DLResult
                 Case menmResult.Running
                     ' ダウンロードのキャンセル
-                    mDownloadClient.CancelAsync()
+                    If mDownloadClient IsNot Nothing Then mDownloadClient.CancelAsync()
                 Case Else
                     '終了済みの場合は、何もしない
 

@@ -59,7 +59,7 @@ Public Class TextBoxEx
         Return ret
     End Function
 
-    <Browsable(True), DefaultValue(False),
+    <Browsable(True), DefaultValue(CType(Nothing, Object)),
      Description("From入力時にToが空欄ならばFromの入力内容をセットします。"),
      Category("Extend - 初期化")>
     Public Property ControlFromToTarget As TextBoxEx

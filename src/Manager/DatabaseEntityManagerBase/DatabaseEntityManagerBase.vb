@@ -122,6 +122,7 @@ Namespace Manager.DatabaseEntityManagerBase
             If String.IsNullOrEmpty(value) Then Return value
 
             '検索用文字列置換
+            value = value.Replace(escapeChar, escapeChar + escapeChar)
             value = value.Replace("%", escapeChar + "%")
             value = value.Replace("_", escapeChar + "_")
 
@@ -241,8 +242,9 @@ Namespace Manager.DatabaseEntityManagerBase
             Dim rList As New List(Of String)
 
             Dim sql As New SqlBuilder
-            sql.AddSqlLine("Select TABLE_NAME")
-            sql.AddSqlLine("  From USER_TABLES")
+            sql.AddSqlLine("Select TABLENAME AS TABLE_NAME")
+            sql.AddSqlLine("  From PG_TABLES")
+            sql.AddSqlLine(" Where TABLEOWNER = CURRENT_USER")
             sql.AddSqlLine(" Order By")
             sql.AddSqlLine("       TABLE_NAME")
             MyDatabase.AddBindInfo(sql)
