@@ -2,7 +2,8 @@
 # Stand-in for the host application's database server: creates a PostgreSQL cluster in a folder of its own,
 # starts it on 127.0.0.1 port 59626 (the program's default), loads hostdb.sql as the role scmain into the
 # database scmain, and writes the connection file connect2.txt into the program's folder, its passwords
-# encrypted as TripleDes.EncryptString does. Does nothing to a server that already runs.
+# encrypted as TripleDes.EncryptString does. Does nothing to a server that already runs; a folder whose
+# server no longer answers (its lock files may name a process that is now another) is started afresh.
 # Usage: start.sh [program folder]   (default: src/bin)
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
@@ -15,18 +16,14 @@ password=${HOSTDB_PASSWORD:-scmain-stand-in}
 as_postgres() { if [ "$(id -u)" = 0 ]; then runuser -u postgres -- "$@"; else "$@"; fi; }
 
 if ! "$pgbin/pg_isready" -q -h 127.0.0.1 -p $port; then
-  if [ ! -s "$data/PG_VERSION" ]; then
-    mkdir -p "$data"
-    [ "$(id -u)" = 0 ] && chown postgres "$data"
-    as_postgres "$pgbin/initdb" -D "$data" -U postgres -E UTF8 --locale=C --auth-local=trust --auth-host=scram-sha-256 > /dev/null
-    fresh=1
-  fi
+  rm -rf "$data"
+  mkdir -p "$data"
+  [ "$(id -u)" = 0 ] && chown postgres "$data"
+  as_postgres "$pgbin/initdb" -D "$data" -U postgres -E UTF8 --locale=C --auth-local=trust --auth-host=scram-sha-256 > /dev/null
   as_postgres "$pgbin/pg_ctl" -D "$data" -l "$data/server.log" -w -s \
     -o "-p $port -k $data -c listen_addresses=127.0.0.1" start
-  if [ "${fresh:-}" = 1 ]; then
-    as_postgres psql -q -h "$data" -p $port -U postgres -c "CREATE ROLE scmain LOGIN PASSWORD '$password'" -c "CREATE DATABASE scmain OWNER scmain"
-    as_postgres psql -q -h "$data" -p $port -U scmain -d scmain -v ON_ERROR_STOP=1 -f "$here/hostdb.sql"
-  fi
+  as_postgres psql -q -h "$data" -p $port -U postgres -c "CREATE ROLE scmain LOGIN PASSWORD '$password'" -c "CREATE DATABASE scmain OWNER scmain"
+  as_postgres psql -q -h "$data" -p $port -U scmain -d scmain -v ON_ERROR_STOP=1 -f "$here/hostdb.sql"
 fi
 
 # connect2.txt: the connection string, then user|password|database|host|port, as MyDataBaseManager.MyOpen reads them.
