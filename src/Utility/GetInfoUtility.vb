@@ -174,36 +174,36 @@ Public Class GetInfoUtility
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function execShell(ByVal wkFileName As String, ByVal wkArguments As String, ByVal outFilename As String) As Boolean
-        Dim pa As New ProcessStartInfo
+        Dim startInfo As New ProcessStartInfo
         execShell = False
 
-        pa.RedirectStandardInput = False
-        pa.RedirectStandardError = True
-        pa.RedirectStandardOutput = True
-        pa.UseShellExecute = False
+        startInfo.RedirectStandardInput = False
+        startInfo.RedirectStandardError = True
+        startInfo.RedirectStandardOutput = True
+        startInfo.UseShellExecute = False
 
         ' This later assignment wins, so standard input ends up redirected. The child runs without
         ' a console window.
-        pa.RedirectStandardInput = True
-        pa.CreateNoWindow = True
+        startInfo.RedirectStandardInput = True
+        startInfo.CreateNoWindow = True
 
-        pa.FileName = wkFileName
-        pa.Arguments = wkArguments
+        startInfo.FileName = wkFileName
+        startInfo.Arguments = wkArguments
 
         Dim output As String
 
-        Using psInfo As Process = Process.Start(pa)
+        Using proc As Process = Process.Start(startInfo)
 
             ' Standard error is drained in the background and standard output is read to the end
             ' before WaitForExit, so the child cannot stall on a full pipe while being waited on.
             ' Output is kept only when there is an output file.
-            psInfo.BeginErrorReadLine()
-            output = psInfo.StandardOutput.ReadToEnd()
+            proc.BeginErrorReadLine()
+            output = proc.StandardOutput.ReadToEnd()
             If outFilename <> "" Then
                 Call WriteText(outFilename, output)
             End If
 
-            psInfo.WaitForExit()                 'プロセスの終了まで待機します。
+            proc.WaitForExit()                 'プロセスの終了まで待機します。
 
         End Using
 
@@ -291,18 +291,18 @@ Public Class GetInfoUtility
             Return False
         End If
 
-        Dim workFilder As String
-        workFilder = WorkFolder & "\" & outFolderName
+        Dim destFolder As String
+        destFolder = WorkFolder & "\" & outFolderName
         ' The destination subfolder must exist before xcopy runs. /Y overwrites existing files
         ' without prompting.
-        Directory.CreateDirectory(workFilder)
+        Directory.CreateDirectory(destFolder)
 
         wkFilename = replacePath(wkFilename)
 
         Call WriteText(outFileName, ControlChars.CrLf)
         Call WriteText(outFileName, "■■■ ファイルコピー ■■■　【" & wkFilename & " → " & outFolderName & "】" & ControlChars.CrLf)
 
-        Call execShell("xcopy", """" & wkFilename & """ """ & workFilder & """  /Y", outFileName)
+        Call execShell("xcopy", """" & wkFilename & """ """ & destFolder & """  /Y", outFileName)
 
         Call WriteText(outFileName, "■■■ 　終　了　　 ■■■" & ControlChars.CrLf)
 
@@ -404,10 +404,10 @@ Public Class GetInfoUtility
             Return False
         End If
 
-        Dim wkPgfPassFile As String
+        Dim wkPgpassBackupPath As String
         ' psql gets its password from this file because -w never prompts. The file is replaced
         ' before the run and removed or restored right after.
-        wkPgfPassFile = PostgresUtility.OutputPgpass(SharedInfo)
+        wkPgpassBackupPath = PostgresUtility.OutputPgpass(SharedInfo)
 
         Dim wkPsql As String
 
@@ -435,7 +435,7 @@ Public Class GetInfoUtility
 
         Call execShell(wkPsql, sb.ToString(), "")
 
-        PostgresUtility.DeletePgpass(wkPgfPassFile)
+        PostgresUtility.DeletePgpass(wkPgpassBackupPath)
 
         getInfoSQL = True
     End Function

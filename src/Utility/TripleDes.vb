@@ -201,10 +201,10 @@ Public Class TripleDes
         If tdesKey Is Nothing Then tdesKey = GetTDesKey()
         If tdesIV Is Nothing Then tdesIV = GetTDesIV()
 
-        Dim src As Integer = CInt(inValue.Length / 2)
-        Dim bytes = New Byte(src - 1) {}
+        Dim byteCount As Integer = CInt(inValue.Length / 2)
+        Dim bytes = New Byte(byteCount - 1) {}
 
-        For i = 0 To src - 1
+        For i = 0 To byteCount - 1
 
             Dim h = inValue.Substring(i * 2, 2)
             bytes(i) = System.Convert.ToByte(h, 16)
@@ -219,19 +219,19 @@ Public Class TripleDes
             tdes.FeedbackSize = 8
             tdes.KeySize = 192
 
-            Using msEncrypt As New MemoryStream
+            Using msDecrypt As New MemoryStream
 
-                Using csEncrypt As New CryptoStream(msEncrypt, tdes.CreateDecryptor(tdesKey, tdesIV), CryptoStreamMode.Write)
+                Using csDecrypt As New CryptoStream(msDecrypt, tdes.CreateDecryptor(tdesKey, tdesIV), CryptoStreamMode.Write)
 
                     ' 復号
-                    csEncrypt.Write(bytes, 0, bytes.Length)
+                    csDecrypt.Write(bytes, 0, bytes.Length)
 
-                    csEncrypt.Close()
+                    csDecrypt.Close()
                 End Using
 
-                retValue = Encoding.UTF8.GetString(msEncrypt.ToArray)
+                retValue = Encoding.UTF8.GetString(msDecrypt.ToArray)
 
-                msEncrypt.Close()
+                msDecrypt.Close()
             End Using
         End Using
 
