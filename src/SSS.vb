@@ -44,7 +44,7 @@ Public Class SSS
     ''' </summary>
     Private ReadOnly myEnc As Encoding = Encoding.GetEncoding("Shift_JIS")
     ' 汎用マスタのXMLスキーマパス
-    Private ReadOnly myHanyoMstXsd As String = My.Application.Info.DirectoryPath & "\Xsd\HanyoMst.xsd"
+    Private ReadOnly myHanyoMstXsd As String = My.Application.Info.DirectoryPath & "\Xsd\" & FILENAME_HANYO_MST_XSD
 
     Private ReadOnly myTable As String() = {"HENKAN_TBL_SITEI_TIME", "NOHIN_SITEI_TIME_KBN"}
     Private XML_FOLDER_NAME As String = "PATTERN"
@@ -244,7 +244,7 @@ Public Class SSS
 
         ' After the dialog, an empty path disables the pattern combo. A missing folder is reported
         ' and also disables it.
-        If String.IsNullOrEmpty(txtOutPutFolder.Text.ToString) Then
+        If String.IsNullOrEmpty(txtOutPutFolder.Text) Then
             cmbPattern.Enabled = False
         Else
             If SetPatternFileName(1) Then
@@ -392,11 +392,11 @@ Public Class SSS
         Dim lComment As StringBuilder = New StringBuilder()
 
         ' サービス名
-        Dim sIam As String = ServiceName(True)
+        Dim svcName As String = ServiceName(True)
 
         ' 説明文
         lComment.AppendLine()
-        lComment.AppendLine(sIam & "をご契約の法人名を入力してください。")
+        lComment.AppendLine(svcName & "をご契約の法人名を入力してください。")
         lComment.AppendLine()
         lComment.AppendLine("※ご契約法人名がわからない場合は、")
         lComment.AppendLine("エグザンプル商事の営業担当にご確認いただくか")
@@ -444,21 +444,19 @@ Public Class SSS
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub cmbPattern_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmbPattern.SelectedValueChanged
-        Dim resutl As New StringBuilder
-
         ' An empty pattern clears the info text without reading any file.
         If String.IsNullOrEmpty(cmbPattern.Text) Then
             lblXmlInfo.Text = ""
             Return
         End If
 
-        Dim GetXMLfileResult As New List(Of Entity.BoundaryEntity.SSSI)
-        Me.GetXMLfileComment(GetXMLfileResult)
+        Dim commentList As New List(Of Entity.BoundaryEntity.SSSI)
+        Me.GetXMLfileComment(commentList)
 
         'Xmlデータの取得範囲
-        If GetXMLfileResult.Count > 0 Then
+        If commentList.Count > 0 Then
             ' Only the first comment row is shown.
-            lblXmlInfo.Text = GetXMLfileResult.Item(0).Comment
+            lblXmlInfo.Text = commentList.Item(0).Comment
         Else
             lblXmlInfo.Text = ""
         End If
@@ -946,8 +944,7 @@ Public Class SSS
     Private Function GetXMLfile(ByRef hanyoHList As List(Of MHanyoHDbEntity), ByRef hanyoMList As List(Of MHanyoMDbEntity)) As Boolean
         'ファイルの読込
         Dim lStrXmlData As String = File.ReadAllText(txtOutPutFolder.Text & "\" & cmbPattern.Text & ".xml", myEnc)
-        Dim xsdpath As String = myHanyoMstXsd
-        Dim dst As DataSet = ConvXmlToDs(lStrXmlData, xsdpath)
+        Dim dst As DataSet = ConvXmlToDs(lStrXmlData, myHanyoMstXsd)
 
         'ヘッダ取得範囲
         Dim lCntRow As Integer
@@ -1043,11 +1040,10 @@ Public Class SSS
     End Function
 
 
-    Private Sub GetXMLfileComment(ByRef hanyoMList As List(Of Entity.BoundaryEntity.SSSI))
+    Private Sub GetXMLfileComment(ByRef commentList As List(Of Entity.BoundaryEntity.SSSI))
         'ファイルの読込
         Dim lStrXmlData As String = File.ReadAllText(txtOutPutFolder.Text & "\" & cmbPattern.Text & ".xml", myEnc)
-        Dim xsdpath As String = myHanyoMstXsd
-        Dim dst As DataSet = ConvXmlToDs(lStrXmlData, xsdpath)
+        Dim dst As DataSet = ConvXmlToDs(lStrXmlData, myHanyoMstXsd)
 
         Dim lCntRow As Integer
 
@@ -1065,7 +1061,7 @@ Public Class SSS
                     End If
                 End With
 
-                hanyoMList.Add(ssi)
+                commentList.Add(ssi)
             Next
         End If
     End Sub
@@ -1115,7 +1111,6 @@ Public Class SSS
     ''' <remarks></remarks>
     Private Function ExecKanriBat() As String
         Dim GetInfoUtil As New GetInfoUtility(SharedInfo)
-        Dim ResultEntity As String = String.Empty
 
         ' ファイル名用日付
         _KekkaFileName = DateTime.Now.ToString("yyyyMMddHHmmss") & "_" & txtCompanyName.Text
@@ -1125,7 +1120,7 @@ Public Class SSS
         ' If the work folder cannot be created, the empty string is returned and nothing is
         ' collected.
         If Not GetInfoUtil.CreateWorkFolder(WorkDirectoryKanriBat(), _KekkaFileName) Then
-            Return ResultEntity
+            Return String.Empty
         End If
 
         ' 28 is the number of collection steps below, each followed by a parameterless
