@@ -21,7 +21,7 @@ Public Class WebDownloadUtility
     Public Enum menmProxyAuthType
         NoProxy = 0
         ''' <summary>
-        ''' The field default of 1 selects this value, and Download leaves the WebClient's own proxy
+        ''' The field's default selects this value, and Download leaves the WebClient's own proxy
         ''' untouched for it, the same as for any unknown number.
         ''' </summary>
         InternetOption = 1
@@ -60,7 +60,7 @@ Public Class WebDownloadUtility
     ''' <summary>ダウンロード結果のエラーメッセージ</summary>
     Private Shared mstrErrMsg As String = String.Empty
     ''' <summary>プロキシ設定種別</summary>
-    Private Shared _proxyAuthType As Integer = 1
+    Private Shared _proxyAuthType As Integer = menmProxyAuthType.InternetOption
     ''' <summary>プロキシアクセス用ユーザID</summary>
     Private Shared _proxyUser As String = String.Empty
     ''' <summary>プロキシアクセス用パスワード</summary>
@@ -275,10 +275,6 @@ Public Class WebDownloadUtility
     ''' </summary>
     ''' <remarks>ダウンロードが成功しなかった場合は例外を送出する</remarks>
     Public Shared Sub DownloadFg()
-
-        '空のデータセットの取得
-        Dim tmpDS As New DataSet
-
 
         ' Download only starts the transfer, and WebClient raises its events through the UI
         ' message loop, so DoEvents must keep pumping or the state never leaves Running.

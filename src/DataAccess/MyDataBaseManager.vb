@@ -96,7 +96,7 @@ Public Class MyDataBaseManager
                 fileName = "\connect.txt"
             End If
 
-            appFilePath = sharedInfo.ApplicationFolderPath & "\SmartCat.Config.xml"
+            appFilePath = sharedInfo.ApplicationFolderPath & "\" & SharedInformation.APP_CONFIG_FILE
 
             userFilePath = sharedInfo.GetAppDataRoot2() & fileName
             publicFilePath = sharedInfo.ApplicationFolderPath & fileName
