@@ -1,6 +1,6 @@
 Imports exec_kanri_bat_2017.Forms
 
-''' <summary>Jobs 1 and 2: the start through MainModule.</summary>
+''' <summary>The start through MainModule.</summary>
 <Collection("UI")>
 Public Class ProgramTests
 

@@ -7,7 +7,7 @@ Imports exec_kanri_bat_2017.Utility
 Imports Ysd.SCat.Core.DataAccess
 Imports Ysd.SCat.Core.Exceptions
 
-''' <summary>Jobs 13 to 18: the program's public calls, against the host database stand-in where they use it.</summary>
+''' <summary>The program's public calls, against the host database stand-in where they use it.</summary>
 <Collection("UI")>
 Public Class PublicCallTests
 

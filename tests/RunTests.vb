@@ -3,7 +3,7 @@ Imports System.Net.Sockets
 Imports System.Threading.Tasks
 
 ''' <summary>
-''' Jobs 7 and 8: 実行 pressed in the running program, with a company name typed, as a user does;
+''' 実行 pressed in the running program, with a company name typed, as a user does;
 ''' the archive is read back with lhasa.
 ''' </summary>
 <Collection("UI")>
@@ -37,7 +37,7 @@ Public Class RunTests
         If Directory.Exists(csvWork) Then Directory.Delete(csvWork, True)
         Dim run = Execute("NoTable.txt")
         Try
-            ' Job 9 stops here under Mono: opening the archive's folder raises an unhandled error.
+            ' Without AllowSendMail.txt the run stops here under Mono: opening the archive's folder raises an unhandled error.
             SendToWindow("エラー")
         Finally
             run.Program.Kill()

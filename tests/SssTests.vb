@@ -3,7 +3,7 @@ Imports exec_kanri_bat_2017.Errors
 Imports exec_kanri_bat_2017.Forms
 Imports exec_kanri_bat_2017.MyApplication
 
-''' <summary>Jobs 4, 5, 6, 10, 11 and 12 through the main form, as MainModule joins it.</summary>
+''' <summary>The main form's folder choice, input checks and connection, the error handler and the text box, as MainModule joins them.</summary>
 <Collection("UI")>
 Public Class SssTests
 
